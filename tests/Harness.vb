@@ -61,6 +61,7 @@ Public Module Harness
     Friend socat, stub As Process
     Friend pump As Control
     Private main As zigbee_module_set.MainForm
+    Private last As Form
 
     ''' <summary>
     ''' The program's main window on the UI thread; a closed one is made and shown again.
@@ -112,10 +113,18 @@ Public Module Harness
     End Function
 
     ''' <summary>
-    ''' Waits for the dialog to be shown and loaded.
+    ''' Waits for the program's own instance of the dialog to be shown and loaded.
     ''' </summary>
     Public Function Opened(Of T As Form)() As T
-        Return OpenForm(GetType(T).Name)
+        Return OpenDialog(GetType(T).Name)
+    End Function
+
+    Public Function OpenDialog(ByVal name As String) As Form
+        WaitFor(Function()
+                    last = CallByName(zigbee_module_set.My.MyProject.Forms, name, CallType.Get)
+                    Return last.Visible
+                End Function, name)
+        Return last
     End Function
 
     ''' <summary>
@@ -204,9 +213,11 @@ Public Module Harness
     End Sub
 
     ''' <summary>
-    ''' Presses a MainForm button, fills the dialog it opens and presses OK.
+    ''' Once the last dialog has closed, presses a MainForm button, fills the dialog it opens and
+    ''' presses OK.
     ''' </summary>
     Public Function Change(Of T As Form)(ByVal button As Button, ByVal fill As Action(Of T)) As T
+        WaitFor(Function() last Is Nothing OrElse Not last.Visible, "the last dialog to close")
         Click(button)
         Dim dialog As T = Opened(Of T)()
         Run(Sub() fill(dialog))

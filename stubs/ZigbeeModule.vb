@@ -23,29 +23,34 @@ Module ZigbeeModule
             starting(&H10)(1) = AscW(args(1)(0))
         End If
         Reset()
-        Console.WriteLine("module stand-in on " & args(0) & ", software id " & ChrW(starting(&H10)(1)) & ChrW(starting(&H10)(0)))
         Using port As New FileStream(args(0), FileMode.Open, FileAccess.ReadWrite, FileShare.ReadWrite, 1)
+            Console.WriteLine("module stand-in on " & args(0) & ", software id " & ChrW(starting(&H10)(1)) & ChrW(starting(&H10)(0)))
             Dim received As New List(Of Byte)
             Dim buffer(99) As Byte
-            Do
-                Dim count As Integer = port.Read(buffer, 0, buffer.Length)
-                If count = 0 Then Exit Do
-                received.AddRange(buffer.Take(count))
+            Try
                 Do
-                    ' Bytes before a frame start are dropped.
-                    While received.Count > 0 AndAlso received(0) <> &HFC
-                        received.RemoveAt(0)
-                    End While
-                    If received.Count < 7 OrElse received.Count < FrameLength(received) Then Exit Do
-                    Dim request() As Byte = received.Take(FrameLength(received)).ToArray()
-                    received.RemoveRange(0, request.Length)
-                    Dim reply() As Byte = Answer(request)
-                    If reply IsNot Nothing Then
-                        port.Write(reply, 0, reply.Length)
-                        port.Flush()
-                    End If
+                    Dim count As Integer = port.Read(buffer, 0, buffer.Length)
+                    If count = 0 Then Exit Do
+                    received.AddRange(buffer.Take(count))
+                    Do
+                        ' Bytes before a frame start are dropped.
+                        While received.Count > 0 AndAlso received(0) <> &HFC
+                            received.RemoveAt(0)
+                        End While
+                        If received.Count < 7 OrElse received.Count < FrameLength(received) Then Exit Do
+                        Dim request() As Byte = received.Take(FrameLength(received)).ToArray()
+                        received.RemoveRange(0, request.Length)
+                        Dim reply() As Byte = Answer(request)
+                        If reply IsNot Nothing Then
+                            port.Write(reply, 0, reply.Length)
+                            port.Flush()
+                        End If
+                    Loop
                 Loop
-            Loop
+            Catch e As IOException
+                ' The other end of the pair is gone.
+                Console.WriteLine("link closed: " & e.Message)
+            End Try
         End Using
     End Sub
 

@@ -135,51 +135,34 @@ Public Class DialogTests
     End Sub
 
     <Fact>
-    Public Sub TwoByteHexEntriesRefuseEmptyBadAndTooLongInput()
+    Public Sub HexEntriesRefuseEmptyBadTooLongAndTooShortInput()
         Connect("A2")
-        ' button, dialog, entry, then the messages for "", "12G4" and "12345"
-        Dim rows(,) As Object = {
-            {Form.Button4, "ChangePanId", "Change_Panid", "输入的PANID为空！", "输入的PANID有错！", "输入的PANID超过了FFFF!"},
-            {Form.Button6, "ChangeDevAddr", "Change_Addr", "输入的网络地址为空！", "输入的地址有错！", "输入的PANID超过了FFFF!"},
-            {Form.Button7, "ChangeUserAddr", "ChangeAddr", "输入的网络地址为空！", "输入的地址有错！", "输入的PANID超过了FFFF!"},
-            {Form.change_data_mode, "ChangeDataMode", "Set_data_mode", "输入的数据传输方式为空！", "输入的十六进制数据有错！", "输入的PANID超过了FFFF!"}}
-        Dim inputs() As String = {"", "12G4", "12345"}
+        ' button, dialog, entry, whether it stays open after a message, then each input with the
+        ' message it gets
+        Dim rows()() As Object = {
+            New Object() {Form.Button4, "ChangePanId", "Change_Panid", False, "", "输入的PANID为空！", "12G4", "输入的PANID有错！", "12345", "输入的PANID超过了FFFF!"},
+            New Object() {Form.Button6, "ChangeDevAddr", "Change_Addr", False, "", "输入的网络地址为空！", "12G4", "输入的地址有错！", "12345", "输入的PANID超过了FFFF!"},
+            New Object() {Form.Button7, "ChangeUserAddr", "ChangeAddr", False, "", "输入的网络地址为空！", "12G4", "输入的地址有错！", "12345", "输入的PANID超过了FFFF!"},
+            New Object() {Form.change_data_mode, "ChangeDataMode", "Set_data_mode", False, "", "输入的数据传输方式为空！", "12G4", "输入的十六进制数据有错！", "12345", "输入的PANID超过了FFFF!"},
+            New Object() {Form.Button5, "ChangeExtPANID", "txt_changed_panid", True, "", "输入的PANID为空！", "11223344556677GG", "输入的PANID有错！",
+                          "11223344556677889", "输入的PANID超过了8个字节!", "112233445566778", "输入的EXT_PANID不足8个字节！"},
+            New Object() {Form.btnKeyCh, "ChangleKey", "txt_changed_key", True, " ", "输入的密钥为空！", "00112233445566778899AABBCCDDEEFG", "输入的密钥有错！",
+                          "00112233445566778899AABBCCDDEEFF0", "输入的密钥超过了16个字节!", "00112233445566778899AABBCCDDEEF", "输入的密钥不足16个字节！"}}
         Dim before As Integer = WrittenCount()
-        For row As Integer = 0 To rows.GetLength(0) - 1
-            For column As Integer = 0 To 2
-                Click(rows(row, 0))
-                Dim dialog As Form = OpenDialog(rows(row, 1))
-                Dim input As String = inputs(column)
-                Run(Sub() Entry(dialog, rows(row, 2)).Text = input)
+        For Each row As Object() In rows
+            Dim dialog As Form = Nothing
+            For pair As Integer = 4 To row.Length - 1 Step 2
+                If dialog Is Nothing OrElse Not row(3) Then
+                    Click(row(0))
+                    dialog = OpenDialog(row(1))
+                End If
+                Dim input As String = row(pair)
+                Run(Sub() Entry(dialog, row(2)).Text = input)
                 Click(dialog.AcceptButton)
-                Assert.Equal(rows(row, column + 3), Answer())
-                WaitFor(Function() Not dialog.Visible, rows(row, 1) & " to close")
+                Assert.Equal(row(pair + 1), Answer())
+                If Not row(3) Then WaitFor(Function() Not dialog.Visible, row(1) & " to close")
             Next
-        Next
-        Assert.Equal(before, WrittenCount())
-    End Sub
-
-    <Fact>
-    Public Sub LongHexEntriesRefuseEmptyBadTooLongAndTooShortInput()
-        Connect("A2")
-        ' button, dialog, entry, then the messages for empty, not hex, too long and too short
-        Dim rows(,) As Object = {
-            {Form.Button5, "ChangeExtPANID", "txt_changed_panid", "", "11223344556677GG", "11223344556677889", "112233445566778",
-             "输入的PANID为空！", "输入的PANID有错！", "输入的PANID超过了8个字节!", "输入的EXT_PANID不足8个字节！"},
-            {Form.btnKeyCh, "ChangleKey", "txt_changed_key", " ", "00112233445566778899AABBCCDDEEFG", "00112233445566778899AABBCCDDEEFF0", "00112233445566778899AABBCCDDEEF",
-             "输入的密钥为空！", "输入的密钥有错！", "输入的密钥超过了16个字节!", "输入的密钥不足16个字节！"}}
-        Dim before As Integer = WrittenCount()
-        For row As Integer = 0 To rows.GetLength(0) - 1
-            Click(rows(row, 0))
-            Dim dialog As Form = OpenDialog(rows(row, 1))
-            For column As Integer = 0 To 3
-                Dim input As String = rows(row, column + 3)
-                Run(Sub() Entry(dialog, rows(row, 2)).Text = input)
-                Click(dialog.AcceptButton)
-                Assert.Equal(rows(row, column + 7), Answer())
-            Next
-            Click(dialog.CancelButton)
-            WaitFor(Function() Not dialog.Visible, rows(row, 1) & " to close")
+            If row(3) Then Click(dialog.CancelButton)
         Next
         Assert.Equal(before, WrittenCount())
     End Sub

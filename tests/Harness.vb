@@ -16,14 +16,11 @@ Public Class ModuleLink
 
     Public Sub New()
         Directory.CreateDirectory(Folder)
-        socat = Process.Start("socat", "pty,raw,echo=0,link=" & ProgramPort & " pty,raw,echo=0,link=" & ModulePort)
-        While Not File.Exists(ModulePort)
-            Thread.Sleep(50)
-        End While
+        StartLink()
         Dim ready As New ManualResetEvent(False)
         Dim ui As New Thread(Sub()
                                  pump = New Control()
-                                 pump.CreateControl()
+                                 Dim handle As IntPtr = pump.Handle
                                  ready.Set()
                                  Application.Run()
                              End Sub)
@@ -34,9 +31,16 @@ Public Class ModuleLink
     End Sub
 
     Public Sub Dispose() Implements IDisposable.Dispose
+        Disconnect()
+        ' Forms are disposed on their own thread, not left to the finalizer at exit.
+        Run(Sub()
+                Dim forms As Object = zigbee_module_set.My.MyProject.Forms
+                For Each field As FieldInfo In forms.GetType().GetFields(BindingFlags.Instance Or BindingFlags.Public Or BindingFlags.NonPublic)
+                    TryCast(field.GetValue(forms), Form)?.Dispose()
+                Next
+            End Sub)
         StopModule()
-        socat.Kill()
-        socat.WaitForExit()
+        StopLink()
         Directory.Delete(Folder, True)
     End Sub
 End Class
@@ -103,15 +107,6 @@ Public Module Harness
         End While
     End Sub
 
-    Private Function OpenForm(ByVal typeName As String) As Form
-        Dim found As Form = Nothing
-        WaitFor(Function()
-                    found = Application.OpenForms.Cast(Of Form)().FirstOrDefault(Function(f) f.GetType().Name = typeName AndAlso f.Visible)
-                    Return found IsNot Nothing
-                End Function, typeName)
-        Return found
-    End Function
-
     ''' <summary>
     ''' Waits for the program's own instance of the dialog to be shown and loaded.
     ''' </summary>
@@ -131,31 +126,57 @@ Public Module Harness
     ''' Waits for a message box, presses its button with this index (0 is OK) and returns its text.
     ''' </summary>
     Public Function Answer(Optional ByVal button As Integer = 0) As String
-        Dim box As Form = OpenForm("MessageBoxForm")
+        Dim box As Form = Nothing
+        WaitFor(Function()
+                    box = Application.OpenForms.Cast(Of Form)().FirstOrDefault(Function(f) f.GetType().Name = "MessageBoxForm" AndAlso f.Visible)
+                    Return box IsNot Nothing
+                End Function, "a message box")
         Dim flags As BindingFlags = BindingFlags.Instance Or BindingFlags.NonPublic
         Dim text As String = box.GetType().GetField("msgbox_text", flags).GetValue(box)
         Click(box.GetType().GetField("buttons", flags).GetValue(box)(button))
         WaitFor(Function() Not box.Visible, "the message box to close")
+        ' The program leaves the box to the finalizer, which fails once the process exits.
+        Run(AddressOf box.Dispose)
         Return text
     End Function
 
+    ''' <summary>
+    ''' Starts socat's pseudo-terminal pair, the serial cable between the program and the module.
+    ''' </summary>
+    Public Sub StartLink()
+        File.Delete(ProgramPort)
+        File.Delete(ModulePort)
+        socat = Process.Start("socat", "pty,raw,echo=0,link=" & ProgramPort & " pty,raw,echo=0,link=" & ModulePort)
+        While Not (File.Exists(ProgramPort) AndAlso File.Exists(ModulePort))
+            Thread.Sleep(50)
+        End While
+    End Sub
+
+    Public Sub StopLink()
+        socat.Kill()
+        socat.WaitForExit()
+    End Sub
+
     Public Sub StartModule(ByVal softwareId As String)
         StopModule()
-        Dim start As New ProcessStartInfo("mono", """" & Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "zigbeemodule.exe") & """ " & ModulePort & " " & softwareId)
+        Dim started As New ManualResetEvent(False)
+        Dim start As New ProcessStartInfo("mono", """" & Path.Combine(Path.GetDirectoryName(GetType(ModuleLink).Assembly.Location), "zigbeemodule.exe") & """ " & ModulePort & " " & softwareId)
         start.UseShellExecute = False
         start.RedirectStandardOutput = True
         stub = Process.Start(start)
         AddHandler stub.OutputDataReceived, Sub(sender, e)
-                                                If e.Data IsNot Nothing AndAlso e.Data.StartsWith("written: ") Then
+                                                If e.Data Is Nothing Then
+                                                ElseIf e.Data.StartsWith("written: ") Then
                                                     SyncLock Written
                                                         Written.Add(e.Data.Substring(9))
                                                     End SyncLock
+                                                ElseIf e.Data.StartsWith("module stand-in on ") Then
+                                                    ' This line says that its end of the pair is open.
+                                                    started.Set()
                                                 End If
                                             End Sub
         stub.BeginOutputReadLine()
-        ' The stand-in prints its first line once its end of the pair is open.
-        WaitFor(Function() Not stub.HasExited, "the module stand-in")
-        Thread.Sleep(1000)
+        Assert.True(started.WaitOne(20000), "the module stand-in did not start")
     End Sub
 
     Public Sub StopModule()

@@ -38,9 +38,26 @@ Public Class MainFormTests
         Assert.False(Run(Function() Form.SerialPort_id.Enabled))
         Disconnect()
         Assert.True(Run(Function() Form.SerialPort_id.Enabled))
+        ' Open, with no reply until the module is back.
+        StopModule()
         Click(Form.ConnectComBtn)
+        WaitFor(Function() Form.ConnectComBtn.Text = "串口(open)", "the port to open")
+        StartModule("A2")
         WaitFor(Function() Form.ConnectComBtn.Text = "串口(connect)", "the first reply")
         Assert.Equal("12 34", Polled(Form.nwkPan_id))
+    End Sub
+
+    <Fact>
+    Public Sub LosingThePortStopsPollingAndSaysSo()
+        Connect("A2")
+        StopLink()
+        Try
+            Assert.Equal("对端口的访问被拒绝", Answer())
+            Assert.Equal("串口(close)", Run(Function() Form.ConnectComBtn.Text))
+            Assert.True(Run(Function() Form.SerialPort_id.Enabled))
+        Finally
+            StartLink()
+        End Try
     End Sub
 
     <Fact>

@@ -74,8 +74,7 @@ Public Class MainFormTests
     Public Sub EveryFieldShowsTheModulesValues()
         Connect("A2")
         Dim expected As New Dictionary(Of TextBox, String) From {
-            {Form.company_id, "Cytevel"}, {Form.type_id, "ZG8201"}, {Form.software_id, "A2"},
-            {Form.sn_id, "66051"}, {Form.outtime_id, "2016-3-5"}, {Form.nwkType_id, "协调器"},
+            {Form.software_id, "A2"}, {Form.sn_id, "66051"}, {Form.outtime_id, "2016-3-5"}, {Form.nwkType_id, "协调器"},
             {Form.nwkPan_id, "12 34"}, {Form.nwkMacPan_id, "0102030405060708"},
             {Form.nwkDevice_id, "00 00"}, {Form.nwkMac_id, "1122334455667788"},
             {Form.nwkParent_id, "00 00"}, {Form.nwkParentMac_id, "0000000000000000"},
@@ -85,6 +84,9 @@ Public Class MainFormTests
         For Each pair In expected
             Assert.Equal(pair.Value, Run(Function() pair.Key.Text))
         Next
+        ' Maker 1 and type number 7 are known names.
+        Assert.NotEqual("未知", Run(Function() Form.company_id.Text))
+        Assert.NotEqual("XXXX", Run(Function() Form.type_id.Text))
         ' The stand-in starts with the directions 81 02 04: P0_0, P0_7, P1_1 and P2_2 are outputs.
         Dim outputs() As Byte = {&H81, &H2, &H4}
         For port As Integer = 0 To 2

@@ -70,16 +70,14 @@ Public Class DialogTests
         Connect("A2")
         Dim before As Integer = WrittenCount()
         Dim dialog As ChangeGPIO = Change(Of ChangeGPIO)(Form.Button2, Sub(d)
-                                                                          d.GPIO_P0.Controls.OfType(Of CheckBox)().Single(Function(c) c.Text = "P0_1").Checked = True
-                                                                          d.GPIO_P2.Controls.OfType(Of CheckBox)().Single(Function(c) c.Text = "P2_0").Checked = True
+                                                                          PortBox(d.GPIO_P0, 0, 1).Checked = True
+                                                                          PortBox(d.GPIO_P2, 2, 0).Checked = True
                                                                       End Sub)
         WaitFor(Function() WrittenCount() >= before + 2, "the port frames to be sent")
         Assert.Equal({"FC-06-0E-00-00-83-77", "FC-06-0E-00-02-05-F3"}, Written.Skip(before))
         WaitCycle()
-        Dim page As Control = Form.Port_config_ui.TabPages(2)
-        Assert.True(Run(Function() page.Controls.OfType(Of CheckBox)().Single(Function(c) c.Text = "P2_0").Checked))
-        page = Form.Port_config_ui.TabPages(0)
-        Assert.True(Run(Function() page.Controls.OfType(Of CheckBox)().Single(Function(c) c.Text = "P0_1").Checked))
+        Assert.True(Run(Function() PortBox(Form.Port_config_ui.TabPages(0), 0, 1).Checked))
+        Assert.True(Run(Function() PortBox(Form.Port_config_ui.TabPages(2), 2, 0).Checked))
     End Sub
 
     <Fact>

@@ -216,6 +216,13 @@ Public Module Harness
     End Sub
 
     ''' <summary>
+    ''' The check box for this port bit, found by its text in a port tab or group.
+    ''' </summary>
+    Public Function PortBox(ByVal page As Control, ByVal port As Integer, ByVal bit As Integer) As CheckBox
+        Return page.Controls.OfType(Of CheckBox)().Single(Function(c) c.Text = "P" & port & "_" & bit)
+    End Function
+
+    ''' <summary>
     ''' Clears the box and waits until a reply fills it again.
     ''' </summary>
     Public Function Polled(ByVal box As TextBox) As String

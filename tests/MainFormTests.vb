@@ -8,10 +8,6 @@ Imports System.Reflection
 <Collection("module")>
 Public Class MainFormTests
 
-    Private Shared Function PortBox(ByVal page As Control, ByVal port As Integer, ByVal bit As Integer) As CheckBox
-        Return page.Controls.OfType(Of CheckBox)().Single(Function(c) c.Text = "P" & port & "_" & bit)
-    End Function
-
     Private Shared Function Field(ByVal window As Form, ByVal name As String) As Object
         Return GetType(zigbee_module_set.MainForm).GetField(name, BindingFlags.Instance Or BindingFlags.NonPublic).GetValue(window)
     End Function

@@ -18,7 +18,6 @@ Public Class ChangeChannel
 
     Private Sub OK_Button_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles OK_Button.Click
         temp_Index = 0
-        Me.DialogResult = System.Windows.Forms.DialogResult.OK
 
         If Change_Channel.Text = "" Then
             MessageBox.Show("输入的信道为空！", "提示", MessageBoxButtons.OK, MessageBoxIcon.Question)
@@ -49,6 +48,7 @@ Public Class ChangeChannel
         End If
 
         MsgBox(user_channel_int.ToString)
+        Me.DialogResult = System.Windows.Forms.DialogResult.OK
         Me.Close()
     End Sub
 
@@ -58,9 +58,9 @@ Public Class ChangeChannel
     End Sub
 
     Private Sub ChangePanId_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
-        ' EM_SETCUEBANNER reads a UTF-16 string, so Unicode bytes are passed even through
-        ' SendMessageA.
-        SendMessage(Me.Change_Channel.Handle, EM_SETCUEBANNER, IntPtr.Zero, System.Text.Encoding.Unicode.GetBytes("11到26十进制数据"))
+        ' EM_SETCUEBANNER reads a null-terminated UTF-16 string, so Unicode bytes are passed even
+        ' through SendMessageA.
+        SendMessage(Me.Change_Channel.Handle, EM_SETCUEBANNER, IntPtr.Zero, System.Text.Encoding.Unicode.GetBytes("11到26十进制数据" & vbNullChar))
 
         temp_Index = 0
 

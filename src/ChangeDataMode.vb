@@ -17,9 +17,6 @@ Public Class ChangeDataMode
 
     Private Sub OK_Button_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles OK_Button.Click
         temp_Index = 0
-        ' When shown with ShowDialog, setting DialogResult closes the dialog once this handler
-        ' returns, including after the early exits below.
-        Me.DialogResult = System.Windows.Forms.DialogResult.OK
         If Set_data_mode.Text.Trim = "" Then
             MessageBox.Show("输入的数据传输方式为空！", "提示", MessageBoxButtons.OK, MessageBoxIcon.Question)
             Exit Sub
@@ -81,6 +78,8 @@ Public Class ChangeDataMode
             MainForm.port_write(send_buffer, send_buffer.Length, 7) ''写之前的参数
         End If
 
+        ' Set only here, so the early exits above leave the dialog open for a correction.
+        Me.DialogResult = System.Windows.Forms.DialogResult.OK
         Me.Close()
     End Sub
 

@@ -17,23 +17,24 @@ Public Class ChangeDevAddr
         ' temp_Index is shared with the load handler and with earlier clicks, so it must restart
         ' at zero.
         temp_Index = 0
-        Me.DialogResult = System.Windows.Forms.DialogResult.OK
 
         If MainForm.software_id.Text.Trim.Equals("A2") Or MainForm.software_id.Text.Trim.Equals("A4") Then
             ' 65534 (&HFFFE) is the not-joined address; this check applies only to software IDs A2
             ' and A4.
             If current_addr_int = 65534 Then
                 MessageBox.Show("未加入网络不能进行网络地址设定！", "提示", MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
+                Me.DialogResult = System.Windows.Forms.DialogResult.OK
                 Exit Sub
             End If
         End If
 
-        If Change_Addr.Text = "" Then
+        If Change_Addr.Text.Trim = "" Then
             MessageBox.Show("输入的网络地址为空！", "提示", MessageBoxButtons.OK, MessageBoxIcon.Question)
             Exit Sub
         Else
 
-            Dim str_array As Char() = Change_Addr.Text.Trim.ToCharArray
+            ' Fewer than four digits are padded with leading zeros, so both bytes are written.
+            Dim str_array As Char() = Change_Addr.Text.Trim.Replace(" ", "").PadLeft(4, "0"c).ToCharArray
 
             For i = 0 To str_array.Length - 1
                 ' This check runs before each character, so a fifth hex digit is refused once four
@@ -46,8 +47,8 @@ Public Class ChangeDevAddr
                     Case "0"c To "9"c
                         If temp_Index Mod 2 = 0 Then
                             ' An even index starts a new byte, discarding its old value; the next
-                            ' digit shifts it up a nibble and adds. Digits fill from the high
-                            ' byte, so "ABC" gives &HAB0C, not &H0ABC.
+                            ' digit shifts it up a nibble and adds. With the padding, "ABC"
+                            ' gives &H0ABC.
                             temp(Fix(temp_Index / 2)) = Convert.ToByte(str_array(i), 16)
                         Else
                             temp(Fix(temp_Index / 2)) <<= 4
@@ -94,6 +95,7 @@ Public Class ChangeDevAddr
                 MainForm.port_write(send_buffer, send_buffer.Length, 7)
             End If
 
+            Me.DialogResult = System.Windows.Forms.DialogResult.OK
             Me.Close()
         End If
 

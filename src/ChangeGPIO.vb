@@ -46,6 +46,7 @@ Public Class ChangeGPIO
 
         If count = 3 Then
             Close()
+            Exit Sub
         End If
 
         index = 0

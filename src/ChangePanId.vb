@@ -20,14 +20,14 @@ Public Class ChangePanId
     Private Sub OK_Button_Click(sender As Object, e As EventArgs) Handles OK_Button.Click
         ' Reset because Load leaves the digit count of the current PAN ID here.
         temp_Index = 0
-        Me.DialogResult = Windows.Forms.DialogResult.OK
         If Change_Panid.Text.Trim = "" Then
             MessageBox.Show("输入的PANID为空！", "提示", MessageBoxButtons.OK, MessageBoxIcon.Question)
             Exit Sub
         End If
 
         Dim array_channel() As Char
-        array_channel = Change_Panid.Text.Trim.ToCharArray
+        ' Fewer than four digits are padded with leading zeros, so both bytes are written.
+        array_channel = Change_Panid.Text.Trim.Replace(" ", "").PadLeft(4, "0"c).ToCharArray
         Dim x As Byte
         For x = 0 To array_channel.Length - 1
             ' This runs before each character. Once four digits are in, any further character is
@@ -82,6 +82,7 @@ Public Class ChangePanId
             MainForm.port_write(send_buffer, send_buffer.Length, 7)
 
         End If
+        Me.DialogResult = Windows.Forms.DialogResult.OK
         Me.Close()
     End Sub
 

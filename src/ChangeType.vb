@@ -4,8 +4,8 @@ Public Class ChangeType
     Private Sub OK_Button_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles OK_Button.Click
         Me.DialogResult = System.Windows.Forms.DialogResult.OK
 
-        ' Nothing is sent when the chosen role text matches the current one.
-        If ComboBox1.SelectedItem.ToString() = DeviveType_txt.Text Then
+        ' Nothing is sent when no role is chosen or the chosen role text matches the current one.
+        If ComboBox1.SelectedItem Is Nothing OrElse ComboBox1.SelectedItem.ToString() = DeviveType_txt.Text Then
         Else
             ' The list order sets the byte: coordinator 0, router 1, end device 2.
             send_value(4) = ComboBox1.SelectedIndex

@@ -14,12 +14,12 @@ Public Class ChangeUserAddr
         ' Load parsed the current address with the same temp_Index, so it is reset before counting
         ' the typed digits.
         temp_Index = 0
-        Me.DialogResult = System.Windows.Forms.DialogResult.OK
         If (ChangeAddr.Text.Trim = "") Then
             MessageBox.Show("输入的网络地址为空！", "提示", MessageBoxButtons.OK, MessageBoxIcon.Question)
             Exit Sub
         End If
-        Dim str() As Char = ChangeAddr.Text.Trim.ToCharArray '把得到的字符串存放在数组中  
+        ' Fewer than four digits are padded with leading zeros, so both bytes are written.
+        Dim str() As Char = ChangeAddr.Text.Trim.Replace(" ", "").PadLeft(4, "0"c).ToCharArray '把得到的字符串存放在数组中  
         For i As Byte = 0 To CInt(str.Length - 1)
             ' The check runs before each character, so the fifth hex digit (temp_Index 4, Fix(4 /
             ' 2) = 2) is rejected; spaces never advance temp_Index, so "12 34" reads as &H1234.
@@ -74,6 +74,7 @@ Public Class ChangeUserAddr
             send_buffer(6) = MainForm.calFCS(send_buffer, 6)
             MainForm.port_write(send_buffer, send_buffer.Length, 7)
         End If
+        Me.DialogResult = System.Windows.Forms.DialogResult.OK
         Me.Close()
     End Sub
 

@@ -16,7 +16,6 @@ Public Class ChangeTime
 
     Private Sub OK_Button_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles OK_Button.Click
         temp_Index = 0
-        Me.DialogResult = System.Windows.Forms.DialogResult.OK
         If txt_modifyTime.Text = "" Then
             MessageBox.Show("输入的数值为空！", "提示", MessageBoxButtons.OK, MessageBoxIcon.Question)
             Return
@@ -44,6 +43,7 @@ Public Class ChangeTime
             MainForm.port_write(send_buffer, send_buffer.Length, 7)
         End If
         MsgBox(modify_wakeup_int.ToString())
+        Me.DialogResult = System.Windows.Forms.DialogResult.OK
         Me.Close()
     End Sub
 
@@ -54,7 +54,7 @@ Public Class ChangeTime
     Public Declare Function SendMessage Lib "user32" Alias "SendMessageA" (ByVal hwnd As IntPtr, ByVal wMsg As Int32, ByVal wParam As IntPtr, ByVal lParam As Byte()) As Int32
     Public Const EM_SETCUEBANNER As Int32 = &H1501
     Private Sub ChangeTime_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
-        SendMessage(txt_modifyTime.Handle, EM_SETCUEBANNER, IntPtr.Zero, System.Text.Encoding.Unicode.GetBytes("最大不超过65秒"))
+        SendMessage(txt_modifyTime.Handle, EM_SETCUEBANNER, IntPtr.Zero, System.Text.Encoding.Unicode.GetBytes("最大不超过65秒" & vbNullChar))
         temp_Index = 0
         txt_CurrentTime.Text = MainForm.txt_wakeup.Text '加载该值
         Dim temp_curTime() As Char = txt_CurrentTime.Text.Trim.ToCharArray()

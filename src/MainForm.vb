@@ -255,14 +255,15 @@ Public Class MainForm
                 Baud = 38400
         End Select
 
-        zgbCom_serial.PortName = portName
-        zgbCom_serial.BaudRate = Baud
-        zgbCom_serial.DataBits = 8
-        zgbCom_serial.Parity = Parity.None
-        zgbCom_serial.StopBits = StopBits.One
-        zgbCom_serial.ReadTimeout = 500
-        zgbCom_serial.WriteTimeout = 500
         Try
+            ' An empty name throws here, and gets the ArgumentException message below.
+            zgbCom_serial.PortName = portName
+            zgbCom_serial.BaudRate = Baud
+            zgbCom_serial.DataBits = 8
+            zgbCom_serial.Parity = Parity.None
+            zgbCom_serial.StopBits = StopBits.One
+            zgbCom_serial.ReadTimeout = 500
+            zgbCom_serial.WriteTimeout = 500
             zgbCom_serial.Open()
             ' The reader loop only runs while this flag is True, so the flag is raised only
             ' after Open succeeds.

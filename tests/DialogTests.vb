@@ -16,6 +16,23 @@ Public Class DialogTests
         Return Run(Function() box.Text)
     End Function
 
+    ''' <summary>
+    ''' Types each input into the open dialog's entry and presses OK; each gets its message, and the
+    ''' dialog stays open for a correction. Then it is cancelled.
+    ''' </summary>
+    Private Shared Sub Refused(ByVal dialog As Form, ByVal name As String, ByVal ParamArray inputsAndMessages() As String)
+        For pair As Integer = 0 To inputsAndMessages.Length - 1 Step 2
+            Dim input As String = inputsAndMessages(pair)
+            Run(Sub() Entry(dialog, name).Text = input)
+            Click(dialog.AcceptButton)
+            Assert.Equal(inputsAndMessages(pair + 1), Answer())
+            Thread.Sleep(300)
+            Assert.True(Run(Function() dialog.Visible), dialog.Name & " closed after """ & input & """")
+        Next
+        Click(dialog.CancelButton)
+        WaitFor(Function() Not (dialog.Visible OrElse dialog.Modal), dialog.Name & " to close")
+    End Sub
+
     <Fact>
     Public Sub ChangeTypeWritesTheRole()
         Connect("A2")
@@ -28,6 +45,9 @@ Public Class DialogTests
         Connect("A2")
         Change(Of ChangePanId)(Form.Button4, Sub(d) d.Change_Panid.Text = "AB CD")
         Assert.Equal("AB CD", Shown(Form.nwkPan_id))
+        ' Fewer than four digits are the low digits of the new value.
+        Change(Of ChangePanId)(Form.Button4, Sub(d) d.Change_Panid.Text = "56")
+        Assert.Equal("00 56", Shown(Form.nwkPan_id))
     End Sub
 
     <Fact>
@@ -44,6 +64,8 @@ Public Class DialogTests
         Connect("A2")
         Change(Of ChangeDevAddr)(Form.Button6, Sub(d) d.Change_Addr.Text = "1A2B")
         Assert.Equal("1A 2B", Shown(Form.nwkDevice_id))
+        Change(Of ChangeDevAddr)(Form.Button6, Sub(d) d.Change_Addr.Text = "ABC")
+        Assert.Equal("0A BC", Shown(Form.nwkDevice_id))
     End Sub
 
     <Fact>
@@ -63,6 +85,8 @@ Public Class DialogTests
         Connect("A2")
         Change(Of ChangeUserAddr)(Form.Button7, Sub(d) d.ChangeAddr.Text = "BEEF")
         Assert.Equal("BE EF", Shown(Form.nwkUserAddr_id))
+        Change(Of ChangeUserAddr)(Form.Button7, Sub(d) d.ChangeAddr.Text = "EF")
+        Assert.Equal("00 EF", Shown(Form.nwkUserAddr_id))
     End Sub
 
     <Fact>
@@ -135,32 +159,20 @@ Public Class DialogTests
     <Fact>
     Public Sub HexEntriesRefuseEmptyBadTooLongAndTooShortInput()
         Connect("A2")
-        ' button, dialog, entry, whether it stays open after a message, then each input with the
-        ' message it gets
+        ' button, dialog, entry, then each input with the message it gets
         Dim rows()() As Object = {
-            New Object() {Form.Button4, "ChangePanId", "Change_Panid", False, "", "输入的PANID为空！", "12G4", "输入的PANID有错！", "12345", "输入的PANID超过了FFFF!"},
-            New Object() {Form.Button6, "ChangeDevAddr", "Change_Addr", False, "", "输入的网络地址为空！", "12G4", "输入的地址有错！", "12345", "输入的PANID超过了FFFF!"},
-            New Object() {Form.Button7, "ChangeUserAddr", "ChangeAddr", False, "", "输入的网络地址为空！", "12G4", "输入的地址有错！", "12345", "输入的PANID超过了FFFF!"},
-            New Object() {Form.change_data_mode, "ChangeDataMode", "Set_data_mode", False, "", "输入的数据传输方式为空！", "12G4", "输入的十六进制数据有错！", "12345", "输入的PANID超过了FFFF!"},
-            New Object() {Form.Button5, "ChangeExtPANID", "txt_changed_panid", True, "", "输入的PANID为空！", "11223344556677GG", "输入的PANID有错！",
+            New Object() {Form.Button4, "ChangePanId", "Change_Panid", "", "输入的PANID为空！", "12G4", "输入的PANID有错！", "12345", "输入的PANID超过了FFFF!"},
+            New Object() {Form.Button6, "ChangeDevAddr", "Change_Addr", "  ", "输入的网络地址为空！", "12G4", "输入的地址有错！", "12345", "输入的PANID超过了FFFF!"},
+            New Object() {Form.Button7, "ChangeUserAddr", "ChangeAddr", "", "输入的网络地址为空！", "12G4", "输入的地址有错！", "12345", "输入的PANID超过了FFFF!"},
+            New Object() {Form.change_data_mode, "ChangeDataMode", "Set_data_mode", "", "输入的数据传输方式为空！", "12G4", "输入的十六进制数据有错！", "12345", "输入的PANID超过了FFFF!"},
+            New Object() {Form.Button5, "ChangeExtPANID", "txt_changed_panid", "", "输入的PANID为空！", "11223344556677GG", "输入的PANID有错！",
                           "11223344556677889", "输入的PANID超过了8个字节!", "112233445566778", "输入的EXT_PANID不足8个字节！"},
-            New Object() {Form.btnKeyCh, "ChangleKey", "txt_changed_key", True, " ", "输入的密钥为空！", "00112233445566778899AABBCCDDEEFG", "输入的密钥有错！",
+            New Object() {Form.btnKeyCh, "ChangleKey", "txt_changed_key", " ", "输入的密钥为空！", "00112233445566778899AABBCCDDEEFG", "输入的密钥有错！",
                           "00112233445566778899AABBCCDDEEFF0", "输入的密钥超过了16个字节!", "00112233445566778899AABBCCDDEEF", "输入的密钥不足16个字节！"}}
         Dim before As Integer = WrittenCount()
         For Each row As Object() In rows
-            Dim dialog As Form = Nothing
-            For pair As Integer = 4 To row.Length - 1 Step 2
-                If dialog Is Nothing OrElse Not row(3) Then
-                    Click(row(0))
-                    dialog = OpenDialog(row(1))
-                End If
-                Dim input As String = row(pair)
-                Run(Sub() Entry(dialog, row(2)).Text = input)
-                Click(dialog.AcceptButton)
-                Assert.Equal(row(pair + 1), Answer())
-                If Not row(3) Then WaitFor(Function() Not dialog.Visible, row(1) & " to close")
-            Next
-            If row(3) Then Click(dialog.CancelButton)
+            Click(row(0))
+            Refused(OpenDialog(row(1)), row(2), row.Skip(3).Cast(Of String)().ToArray())
         Next
         Assert.Equal(before, WrittenCount())
     End Sub
@@ -174,19 +186,10 @@ Public Class DialogTests
         Change(Of ChangeType)(Form.Button3, Sub(d) d.ComboBox1.SelectedIndex = 2)
         Assert.Equal("终端", Shown(Form.nwkType_id))
         Dim before As Integer = WrittenCount()
-        For Each channel As String In {"10", "27", "x"}
-            Change(Of ChangeChannel)(Form.BtnChCh, Sub(d) d.Change_Channel.Text = channel)
-            Assert.Equal("输入的数值有错！", Answer())
-        Next
-        Change(Of ChangeChannel)(Form.BtnChCh, Sub(d) d.Change_Channel.Text = "")
-        Assert.Equal("输入的信道为空！", Answer())
-        For Each time As String In {"66", "x"}
-            Change(Of ChangeTime)(Form.btn_wakeup, Sub(d) d.txt_modifyTime.Text = time)
-            Assert.Equal("输入的数值有错！", Answer())
-        Next
-        Change(Of ChangeTime)(Form.btn_wakeup, Sub(d) d.txt_modifyTime.Text = "")
-        Assert.Equal("输入的数值为空！", Answer())
-        Thread.Sleep(500)
+        Click(Form.BtnChCh)
+        Refused(Opened(Of ChangeChannel)(), "Change_Channel", "10", "输入的数值有错！", "27", "输入的数值有错！", "x", "输入的数值有错！", "", "输入的信道为空！")
+        Click(Form.btn_wakeup)
+        Refused(Opened(Of ChangeTime)(), "txt_modifyTime", "66", "输入的数值有错！", "x", "输入的数值有错！", "", "输入的数值为空！")
         Assert.Equal(before, WrittenCount())
     End Sub
 
@@ -196,6 +199,8 @@ Public Class DialogTests
         Dim before As Integer = WrittenCount()
         Change(Of ChangeType)(Form.Button3, Sub(d) d.ComboBox1.SelectedIndex = 0)
         Change(Of ChangePanId)(Form.Button4, Sub(d) d.Change_Panid.Text = "1234")
+        ' No role chosen.
+        Change(Of ChangeType)(Form.Button3, Sub(d) d.ComboBox1.SelectedIndex = -1)
         Dim extPanId As ChangeExtPANID = Change(Of ChangeExtPANID)(Form.Button5, Sub(d) d.txt_changed_panid.Text = "0102030405060708")
         ' This dialog stays open when nothing changed.
         Thread.Sleep(500)

@@ -66,6 +66,7 @@ Public Module Harness
     Friend pump As Control
     Private main As zigbee_module_set.MainForm
     Private last As Form
+    Private thrown As Exception
 
     ''' <summary>
     ''' The program's main window on the UI thread; a closed one is made and shown again.
@@ -92,7 +93,14 @@ Public Module Harness
     ''' Runs the work without waiting for it, for work that may open a modal window.
     ''' </summary>
     Public Sub Post(ByVal work As Action)
-        pump.BeginInvoke(work)
+        pump.BeginInvoke(Sub()
+                             Try
+                                 work()
+                             Catch e As Exception
+                                 ' BeginInvoke would keep it from the test; the next wait throws it.
+                                 thrown = e
+                             End Try
+                         End Sub)
     End Sub
 
     Public Sub Click(ByVal button As IButtonControl)
@@ -102,6 +110,8 @@ Public Module Harness
     Public Sub WaitFor(ByVal condition As Func(Of Boolean), ByVal what As String)
         Dim deadline As Date = Date.Now.AddSeconds(20)
         While Not Run(condition)
+            Dim e As Exception = Interlocked.Exchange(thrown, Nothing)
+            If e IsNot Nothing Then Throw New Exception("a handler threw while waiting for " & what, e)
             Assert.True(Date.Now < deadline, "timed out waiting for " & what)
             Thread.Sleep(50)
         End While
@@ -245,7 +255,8 @@ Public Module Harness
     ''' presses OK.
     ''' </summary>
     Public Function Change(Of T As Form)(ByVal button As Button, ByVal fill As Action(Of T)) As T
-        WaitFor(Function() last Is Nothing OrElse Not last.Visible, "the last dialog to close")
+        ' A dialog opened before the last one's modal loop has ended is closed with it.
+        WaitFor(Function() last Is Nothing OrElse Not (last.Visible OrElse last.Modal), "the last dialog to close")
         Click(button)
         Dim dialog As T = Opened(Of T)()
         Run(Sub() fill(dialog))

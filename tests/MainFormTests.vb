@@ -59,11 +59,14 @@ Public Class MainFormTests
     <Fact>
     Public Sub APortThatCannotOpenShowsItsMessageAndStaysClosed()
         Disconnect()
-        Run(Sub() Form.SerialPort_id.Text = Path.Combine(Folder, "missing"))
-        Click(Form.ConnectComBtn)
-        Assert.Equal("此端口处于无效状态", Answer())
-        Assert.Equal("串口(close)", Run(Function() Form.ConnectComBtn.Text))
-        Assert.True(Run(Function() Form.SerialPort_id.Enabled))
+        ' A missing port, then an empty name, as when no port is listed.
+        For Each name As String In {Path.Combine(Folder, "missing"), ""}
+            Run(Sub() Form.SerialPort_id.Text = name)
+            Click(Form.ConnectComBtn)
+            Assert.Equal(If(name = "", "端口名称不是以COM开始的", "此端口处于无效状态"), Answer())
+            Assert.Equal("串口(close)", Run(Function() Form.ConnectComBtn.Text))
+            Assert.True(Run(Function() Form.SerialPort_id.Enabled))
+        Next
     End Sub
 
     <Fact>

@@ -109,12 +109,15 @@ Public Module Harness
 
     Public Sub WaitFor(ByVal condition As Func(Of Boolean), ByVal what As String)
         Dim deadline As Date = Date.Now.AddSeconds(20)
-        While Not Run(condition)
+        Do
+            Dim met As Boolean = Run(condition)
+            ' Checked after the condition, which runs behind any posted work, even when it is met.
             Dim e As Exception = Interlocked.Exchange(thrown, Nothing)
             If e IsNot Nothing Then Throw New Exception("a handler threw while waiting for " & what, e)
+            If met Then Return
             Assert.True(Date.Now < deadline, "timed out waiting for " & what)
             Thread.Sleep(50)
-        End While
+        Loop
     End Sub
 
     ''' <summary>

@@ -57,7 +57,7 @@ Public Class ChangeChannel
         Me.Close()
     End Sub
 
-    Private Sub ChangePanId_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub ChangeChannel_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
         ' EM_SETCUEBANNER reads a null-terminated UTF-16 string, so Unicode bytes are passed even
         ' through SendMessageA.
         SendMessage(Me.Change_Channel.Handle, EM_SETCUEBANNER, IntPtr.Zero, System.Text.Encoding.Unicode.GetBytes("11到26十进制数据" & vbNullChar))

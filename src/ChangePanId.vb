@@ -25,42 +25,42 @@ Public Class ChangePanId
             Exit Sub
         End If
 
-        Dim array_channel() As Char
+        Dim array_panid() As Char
         ' Fewer than four digits are padded with leading zeros, so both bytes are written.
-        array_channel = Change_Panid.Text.Trim.Replace(" ", "").PadLeft(4, "0"c).ToCharArray
+        array_panid = Change_Panid.Text.Trim.Replace(" ", "").PadLeft(4, "0"c).ToCharArray
         Dim x As Byte
-        For x = 0 To array_channel.Length - 1
+        For x = 0 To array_panid.Length - 1
             ' This runs before each character. Once four digits are in, any further character is
             ' rejected, even a space.
             If Fix(temp_Index / 2) > 1 Then
                 MessageBox.Show("输入的PANID超过了FFFF!", "提示", MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
                 Exit Sub
             End If
-            Select Case array_channel(x)
+            Select Case array_panid(x)
                 Case "0" To "9"
                     ' An even digit starts a byte, and an odd digit shifts it up a nibble and
                     ' adds. "12AB" gives temp = {&H12, &HAB}.
                     If temp_Index Mod 2 = 0 Then
-                        temp(Fix(temp_Index / 2)) = Convert.ToByte(array_channel(x), 16)
+                        temp(Fix(temp_Index / 2)) = Convert.ToByte(array_panid(x), 16)
                     Else
                         temp(Fix(temp_Index / 2)) <<= 4
-                        temp(Fix(temp_Index / 2)) += Convert.ToByte(array_channel(x), 16)
+                        temp(Fix(temp_Index / 2)) += Convert.ToByte(array_panid(x), 16)
                     End If
                     temp_Index += 1
                 Case "A" To "F"
                     If temp_Index Mod 2 = 0 Then
-                        temp(Fix(temp_Index / 2)) = Convert.ToByte(array_channel(x), 16)
+                        temp(Fix(temp_Index / 2)) = Convert.ToByte(array_panid(x), 16)
                     Else
                         temp(Fix(temp_Index / 2)) <<= 4
-                        temp(Fix(temp_Index / 2)) += Convert.ToByte(array_channel(x), 16)
+                        temp(Fix(temp_Index / 2)) += Convert.ToByte(array_panid(x), 16)
                     End If
                     temp_Index += 1
                 Case "a" To "f"
                     If temp_Index Mod 2 = 0 Then
-                        temp(Fix(temp_Index / 2)) = Convert.ToByte(array_channel(x), 16)
+                        temp(Fix(temp_Index / 2)) = Convert.ToByte(array_panid(x), 16)
                     Else
                         temp(Fix(temp_Index / 2)) <<= 4
-                        temp(Fix(temp_Index / 2)) += Convert.ToByte(array_channel(x), 16)
+                        temp(Fix(temp_Index / 2)) += Convert.ToByte(array_panid(x), 16)
                     End If
                     temp_Index += 1
                 ' Inner spaces are skipped and are not counted as digits.
@@ -95,36 +95,36 @@ Public Class ChangePanId
         temp_Index = 0
         Current_PanId.Text = MainForm.nwkPan_id.Text
 
-        Dim array_channel() As Char
-        array_channel = Current_PanId.Text.Trim.ToCharArray
-        If array_channel.Length > 0 Then
+        Dim array_panid() As Char
+        array_panid = Current_PanId.Text.Trim.ToCharArray
+        If array_panid.Length > 0 Then
             Dim x As Byte
-            For x = 0 To array_channel.Length - 1
+            For x = 0 To array_panid.Length - 1
                 ' Unlike in OK_Button_Click, characters that are not hex digits are skipped here
                 ' without a message.
-                Select Case array_channel(x)
+                Select Case array_panid(x)
                     Case "0" To "9"
                         If temp_Index Mod 2 = 0 Then
-                            temp(Fix(temp_Index / 2)) = Convert.ToByte(array_channel(x), 16)
+                            temp(Fix(temp_Index / 2)) = Convert.ToByte(array_panid(x), 16)
                         Else
                             temp(Fix(temp_Index / 2)) <<= 4
-                            temp(Fix(temp_Index / 2)) += Convert.ToByte(array_channel(x), 16)
+                            temp(Fix(temp_Index / 2)) += Convert.ToByte(array_panid(x), 16)
                         End If
                         temp_Index += 1
                     Case "A" To "F"
                         If temp_Index Mod 2 = 0 Then
-                            temp(Fix(temp_Index / 2)) = Convert.ToByte(array_channel(x), 16)
+                            temp(Fix(temp_Index / 2)) = Convert.ToByte(array_panid(x), 16)
                         Else
                             temp(Fix(temp_Index / 2)) <<= 4
-                            temp(Fix(temp_Index / 2)) += Convert.ToByte(array_channel(x), 16)
+                            temp(Fix(temp_Index / 2)) += Convert.ToByte(array_panid(x), 16)
                         End If
                         temp_Index += 1
                     Case "a" To "f"
                         If temp_Index Mod 2 = 0 Then
-                            temp(Fix(temp_Index / 2)) = Convert.ToByte(array_channel(x), 16)
+                            temp(Fix(temp_Index / 2)) = Convert.ToByte(array_panid(x), 16)
                         Else
                             temp(Fix(temp_Index / 2)) <<= 4
-                            temp(Fix(temp_Index / 2)) += Convert.ToByte(array_channel(x), 16)
+                            temp(Fix(temp_Index / 2)) += Convert.ToByte(array_panid(x), 16)
                         End If
                         temp_Index += 1
                 End Select

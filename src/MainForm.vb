@@ -4,7 +4,7 @@ Imports System.Threading
 
 ''' <summary>
 ''' MainForm polls the module over one serial port. A UI timer writes one read command per tick,
-''' a background thread collects the reply, and Handle_serial_Date decodes it on the UI thread
+''' a background thread collects the reply, and Handle_serial_Data decodes it on the UI thread
 ''' into the text boxes.
 ''' </summary>
 Public Class MainForm
@@ -22,7 +22,7 @@ Public Class MainForm
     Public ZGB_CONNECT_FLAG As Boolean = False
     Public ExtPanidFlag As Boolean = False
     ''' <summary>
-    ''' existInSecurity looks these four lists up with workType 0, 1, 2 and 3. Entries are
+    ''' existInProduct looks these four lists up with workType 0, 1, 2 and 3. Entries are
     ''' compared, trimmed, against the two-character software id from reply 16.
     ''' </summary>
     Private SECURITY_PRODUCT() As String = {"A2", "B2", "C2", "V2"}
@@ -49,7 +49,7 @@ Public Class MainForm
     ''' <summary>
     ''' Each row is one 7-byte read request: FC, 03, a command code, three zero bytes, then an
     ''' XOR check byte over the first six. For example FC xor 03 xor 11 = EE. The reply carries
-    ''' the code in bytes 2 and 3, and Handle_serial_Date switches on it. Rows are addressed by
+    ''' the code in bytes 2 and 3, and Handle_serial_Data switches on it. Rows are addressed by
     ''' index, not by code.
     ''' </summary>
     Private Command_id(,) As Byte = { _
@@ -137,7 +137,7 @@ Public Class MainForm
     End Sub
     ''' <summary>
     ''' The button text doubles as the connection state. "串口(close)" means closed, "串口(open)"
-    ''' means the port is open with no reply yet, and "串口(connect)" is set by Handle_serial_Date
+    ''' means the port is open with no reply yet, and "串口(connect)" is set by Handle_serial_Data
     ''' on the first reply. These strings must stay identical everywhere they are compared.
     ''' </summary>
     Private Sub ConnectComBtn_Click(ByVal sender As Object, ByVal e As EventArgs) Handles ConnectComBtn.Click
@@ -190,13 +190,13 @@ Public Class MainForm
         Dim i As Byte
         ' The list is chosen again on every tick, because software_id is only filled in once
         ' reply 16 arrives. An empty or unknown id falls through to the A1_A0 list.
-        If existInSecurity(software_id.Text.Trim(), 3) Then
+        If existInProduct(software_id.Text.Trim(), 3) Then
             max_index = command_index_A3.Length - 1
             command_index = command_index_A3
         ElseIf software_id.Text.Trim().Equals("A4") Then
             max_index = command_index_A4.Length - 1
             command_index = command_index_A4
-        ElseIf existInSecurity(software_id.Text.Trim(), 0) Then
+        ElseIf existInProduct(software_id.Text.Trim(), 0) Then
             max_index = command_index_A2.Length - 1
             command_index = command_index_A2
         Else
@@ -284,7 +284,7 @@ Public Class MainForm
     End Function
     ''' <summary>
     ''' This runs on the background thread. It reads only once at least Expire_len bytes are
-    ''' waiting, then hands the buffer to the UI thread. Invoke blocks until Handle_serial_Date
+    ''' waiting, then hands the buffer to the UI thread. Invoke blocks until Handle_serial_Data
     ''' returns, so the buffer is not refilled while it is being decoded.
     ''' </summary>
     Private Sub port_read()
@@ -297,7 +297,7 @@ Public Class MainForm
                     If temp >= zgb_serialReceive_buffer.Expire_len Then
                         zgb_serialReceive_buffer.Data_len = temp
                         zgb_serialReceive_buffer.receive_valide = True
-                        Invoke(New function_point(AddressOf Handle_serial_Date))
+                        Invoke(New function_point(AddressOf Handle_serial_Data))
                     End If
                 End If
             Catch e As TimeoutException
@@ -349,8 +349,8 @@ Public Class MainForm
     ''' byte first, data starts at byte 4, and the last byte received is the XOR of all bytes
     ''' before it.
     ''' </summary>
-    Private Sub Handle_serial_Date()
-        Dim err_code As UInt16 = 0
+    Private Sub Handle_serial_Data()
+        Dim command_code As UInt16 = 0
         Dim temp1 As UInt32 = 0
         If ConnectComBtn.Text = "串口(connect)" Then
 
@@ -365,10 +365,10 @@ Public Class MainForm
                 MsgBox("error=80  " & zgb_serialReceive_buffer.Receive_data(1).ToString("X2"))
             Else
                 ' Bytes 2 and 3 of 10 00 give code 16.
-                err_code = zgb_serialReceive_buffer.Receive_data(3)
-                err_code = err_code << 8
-                err_code = err_code + zgb_serialReceive_buffer.Receive_data(2)
-                Select Case err_code
+                command_code = zgb_serialReceive_buffer.Receive_data(3)
+                command_code = command_code << 8
+                command_code = command_code + zgb_serialReceive_buffer.Receive_data(2)
+                Select Case command_code
                     Case 2
                         ' Two-byte values arrive low byte first and are shown high byte first,
                         ' so 34 12 becomes "12 34".
@@ -548,7 +548,7 @@ Public Class MainForm
     ''' were.
     ''' </summary>
     Private Sub A2ControlDisplay(ByVal softwareName As String)
-        If existInSecurity(softwareName.Trim(), 0) Then
+        If existInProduct(softwareName.Trim(), 0) Then
             If Not lbl_key.Visible Then
                 lbl_key.Visible = True
             End If
@@ -561,7 +561,7 @@ Public Class MainForm
             If Not BtnChCh.Visible Then
                 BtnChCh.Visible = True
             End If
-        ElseIf existInSecurity(softwareName.Trim(), 1) Then
+        ElseIf existInProduct(softwareName.Trim(), 1) Then
             If lbl_key.Visible Then
                 lbl_key.Visible = False
             End If
@@ -574,7 +574,7 @@ Public Class MainForm
             If Not BtnChCh.Visible Then
                 BtnChCh.Visible = True
             End If
-        ElseIf existInSecurity(softwareName.Trim(), 2) Then
+        ElseIf existInProduct(softwareName.Trim(), 2) Then
             If lbl_key.Visible Then
                 lbl_key.Visible = False
             End If
@@ -591,7 +591,7 @@ Public Class MainForm
 
         ' The three-in-one family locks P0_0 to P0_3. The new mask only takes effect on the
         ' next port reply, since Enabled is set there.
-        If existInSecurity(softwareName.Trim(), 3) Then
+        If existInProduct(softwareName.Trim(), 3) Then
             If Not BtnChCh.Visible Then
                 BtnChCh.Visible = True
             End If
@@ -840,7 +840,7 @@ Public Class MainForm
     ''' workType picks the list: 0 security, 1 channel, 2 raw, 3 three-in-one. Any other value
     ''' returns False.
     ''' </summary>
-    Private Function existInSecurity(ByVal param As String, ByVal workType As Byte) As Boolean
+    Private Function existInProduct(ByVal param As String, ByVal workType As Byte) As Boolean
         Dim workArray() As String
         If workType = 0 Then
             workArray = SECURITY_PRODUCT
@@ -929,7 +929,7 @@ Public Class MainForm
         End Sub
     End Class
     ''' <summary>
-    ''' Passed to Invoke so that Handle_serial_Date runs on the UI thread.
+    ''' Passed to Invoke so that Handle_serial_Data runs on the UI thread.
     ''' </summary>
     Public Delegate Sub function_point()
 End Class

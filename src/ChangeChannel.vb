@@ -28,7 +28,7 @@ Public Class ChangeChannel
             temp = CByte(Change_Channel.Text.Trim())
             ' Only channels 11 to 26 are accepted; non-numeric text or values outside 0 to 255
             ' make CByte throw and get the same message.
-            If (temp < CByte(&HB)) Or (temp > CByte(&H1A)) Then
+            If (temp < &HB) Or (temp > &H1A) Then
                 Throw New Exception
             End If
         Catch ex As Exception
@@ -40,10 +40,10 @@ Public Class ChangeChannel
         ' Nothing is sent when the channel is unchanged.
         If user_channel_int <> current_channel_int Then
             send_buffer(4) = user_channel_int
-            send_buffer(5) = CByte(&H0)
+            send_buffer(5) = &H0
             ' The checksum must be computed after bytes 4 and 5 are set, or it covers the old
             ' channel.
-            send_buffer(6) = CByte(MainForm.calFCS(send_buffer, 6))
+            send_buffer(6) = MainForm.calFCS(send_buffer, 6)
             MainForm.port_write(send_buffer, send_buffer.Length, 7)
         End If
 

@@ -65,10 +65,10 @@ Public Class ChangeGPIO
         send_buffer(4) = index
         send_buffer(5) = change_gpio_value(index)
         ' The checksum covers the first six bytes.
-        send_buffer(6) = CByte(MainForm.calFCS(send_buffer, 6))
+        send_buffer(6) = MainForm.calFCS(send_buffer, 6)
         '更改的gpio有效
         If change_gpio_value(index) <> gpio_value(index) Then
-            MainForm.port_write(send_buffer, CByte(send_buffer.Length), 7)
+            MainForm.port_write(send_buffer, send_buffer.Length, 7)
         End If
 
         index += 1

@@ -20,7 +20,7 @@ Public Class ChangeUserAddr
         End If
         ' Fewer than four digits are padded with leading zeros, so both bytes are written.
         Dim str() As Char = ChangeAddr.Text.Trim.Replace(" ", "").PadLeft(4, "0"c).ToCharArray '把得到的字符串存放在数组中  
-        For i As Byte = 0 To CInt(str.Length - 1)
+        For i As Byte = 0 To str.Length - 1
             ' The check runs before each character, so the fifth hex digit (temp_Index 4, Fix(4 /
             ' 2) = 2) is rejected; spaces never advance temp_Index, so "12 34" reads as &H1234.
             If Fix(temp_Index / 2) > 1 Then
@@ -32,26 +32,26 @@ Public Class ChangeUserAddr
                     ' Even digit positions start a new byte and odd ones shift it and add, e.g.
                     ' "1A" gives 1, then &H10 + &HA = &H1A.
                     If temp_Index Mod 2 = 0 Then
-                        temp(CInt(Fix(temp_Index / 2))) = Convert.ToByte(CStr(str(i)), 16)
+                        temp(Fix(temp_Index / 2)) = Convert.ToByte(str(i), 16)
                     Else
-                        temp(CInt(Fix(temp_Index / 2))) <<= 4
-                        temp(CInt(Fix(temp_Index / 2))) += Convert.ToByte(CStr(str(i)), 16)
+                        temp(Fix(temp_Index / 2)) <<= 4
+                        temp(Fix(temp_Index / 2)) += Convert.ToByte(str(i), 16)
                     End If
                     temp_Index += 1
                 Case "A" To "F"
                     If temp_Index Mod 2 = 0 Then
-                        temp(CInt(Fix(temp_Index / 2))) = Convert.ToByte(CStr(str(i)), 16)
+                        temp(Fix(temp_Index / 2)) = Convert.ToByte(str(i), 16)
                     Else
-                        temp(CInt(Fix(temp_Index / 2))) <<= 4
-                        temp(CInt(Fix(temp_Index / 2))) += Convert.ToByte(CStr(str(i)), 16)
+                        temp(Fix(temp_Index / 2)) <<= 4
+                        temp(Fix(temp_Index / 2)) += Convert.ToByte(str(i), 16)
                     End If
                     temp_Index += 1
                 Case "a" To "f"
                     If temp_Index Mod 2 = 0 Then
-                        temp(CInt(Fix(temp_Index / 2))) = Convert.ToByte(CStr(str(i)), 16)
+                        temp(Fix(temp_Index / 2)) = Convert.ToByte(str(i), 16)
                     Else
-                        temp(CInt(Fix(temp_Index / 2))) <<= 4
-                        temp(CInt(Fix(temp_Index / 2))) += Convert.ToByte(CStr(str(i)), 16)
+                        temp(Fix(temp_Index / 2)) <<= 4
+                        temp(Fix(temp_Index / 2)) += Convert.ToByte(str(i), 16)
                     End If
                     temp_Index += 1
                 Case " "
@@ -60,9 +60,9 @@ Public Class ChangeUserAddr
                     Exit Sub
             End Select
         Next i
-        dev_address_int = CInt(temp(0))
+        dev_address_int = temp(0)
         dev_address_int <<= 8
-        dev_address_int += CInt(temp(1))
+        dev_address_int += temp(1)
         ' The frame is only sent when the address differs from the one read in Load.
         If dev_address_int <> current_addr_int Then
             ' The address goes out low byte first, e.g. &H1234 puts &H34 in byte 4 and &H12 in
@@ -89,39 +89,39 @@ Public Class ChangeUserAddr
         Dim str() As Char = UserAddr.Text.Trim.ToCharArray '把得到的字符串存放在数组中  
         If str.Length > 0 Then
             ' Characters that are not hex digits are skipped here without a message.
-            For i As Byte = 0 To CInt(str.Length - 1)
+            For i As Byte = 0 To str.Length - 1
                 Select Case str(i)
                     Case "0" To "9"
                         If temp_Index Mod 2 = 0 Then
-                            temp(CInt(Fix(temp_Index / 2))) = Convert.ToByte(CStr(str(i)), 16)
+                            temp(Fix(temp_Index / 2)) = Convert.ToByte(str(i), 16)
                         Else
-                            temp(CInt(Fix(temp_Index / 2))) <<= 4
-                            temp(CInt(Fix(temp_Index / 2))) += Convert.ToByte(CStr(str(i)), 16)
+                            temp(Fix(temp_Index / 2)) <<= 4
+                            temp(Fix(temp_Index / 2)) += Convert.ToByte(str(i), 16)
                         End If
                         temp_Index += 1
                     Case "A" To "F"
                         If temp_Index Mod 2 = 0 Then
-                            temp(CInt(Fix(temp_Index / 2))) = Convert.ToByte(CStr(str(i)), 16)
+                            temp(Fix(temp_Index / 2)) = Convert.ToByte(str(i), 16)
                         Else
-                            temp(CInt(Fix(temp_Index / 2))) <<= 4
-                            temp(CInt(Fix(temp_Index / 2))) += Convert.ToByte(CStr(str(i)), 16)
+                            temp(Fix(temp_Index / 2)) <<= 4
+                            temp(Fix(temp_Index / 2)) += Convert.ToByte(str(i), 16)
                         End If
                         temp_Index += 1
                     Case "a" To "f"
                         If temp_Index Mod 2 = 0 Then
-                            temp(CInt(Fix(temp_Index / 2))) = Convert.ToByte(CStr(str(i)), 16)
+                            temp(Fix(temp_Index / 2)) = Convert.ToByte(str(i), 16)
                         Else
-                            temp(CInt(Fix(temp_Index / 2))) <<= 4
-                            temp(CInt(Fix(temp_Index / 2))) += Convert.ToByte(CStr(str(i)), 16)
+                            temp(Fix(temp_Index / 2)) <<= 4
+                            temp(Fix(temp_Index / 2)) += Convert.ToByte(str(i), 16)
                         End If
                         temp_Index += 1
                 End Select
             Next i
 
         End If
-        current_addr_int = CInt(temp(0))
+        current_addr_int = temp(0)
         current_addr_int <<= 8
-        current_addr_int += CInt(temp(1))
+        current_addr_int += temp(1)
 
     End Sub
 End Class

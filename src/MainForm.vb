@@ -142,8 +142,6 @@ Public Class MainForm
     ''' </summary>
     Private Sub ConnectComBtn_Click(ByVal sender As Object, ByVal e As EventArgs) Handles ConnectComBtn.Click
         Dim result As Boolean = False
-        Dim send_data() As Byte = {&HFF, &HFF, &HFF, &HFF}
-        send_data(3) = calFCS(send_data, 3)
         If ConnectComBtn.Text = "串口(close)" Then
             ' The combo index is passed, not the text. serial_port_init maps 0 to 4 onto 9600
             ' to 115200.
@@ -456,7 +454,6 @@ Public Class MainForm
                                     Dim ctl_temp As CheckBox = Port_config_ui.TabPages(i).Controls(7 - j)
                                     ctl_temp.Checked = IIf(zgb_serialReceive_buffer.Receive_data(i + 4) And (&H1 << j), True, False)
                                     ctl_temp.Enabled = IIf(((GPIO(i).maskbit) And (&H1 << j)), False, True)
-                                    ctl_temp = Nothing
                                 Next
                             Next
                         End If
@@ -717,7 +714,7 @@ Public Class MainForm
                 ' This is FC 06 01 00 00 00 followed by its XOR check byte FB, and a 7-byte
                 ' reply is expected. The 3 s delay is set only when the reset was confirmed.
                 Dim send_data() As Byte = {&HFC, &H6, &H1, &H0, &H0, &H0, &HFB}
-                port_write(send_data, 7, 7)
+                port_write(send_data, send_data.Length, 7)
                 zgbTimer.Interval = 3000
             End If
         Else
